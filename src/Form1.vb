@@ -131,7 +131,7 @@ Public Class Form1
             Dim UserEMCYErr As UserEMCYISR = New UserEMCYISR(AddressOf EMCYISR)
 
             I8123_InstallNMTErrISR(SLOT, UserNMTErr)
-            I8123_InstallNMTErrISR(SLOT, UserEMCYErr)
+            I8123_InstallEMCYISR(SLOT, UserEMCYErr)
             ' Slot and baud are locked while the master runs, because Shutdown and form close act
             ' on the SLOT held here.
             Combo_Slot.Enabled = False
