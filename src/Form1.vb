@@ -76,15 +76,9 @@ Public Class Form1
                 DelayTime = 7
             Case 2
                 DelayTime = 3
-            Case 3
-                 
-            Case 4
+            Case 3, 4
                 DelayTime = 1
-            Case 5
-
-            Case 6
-
-            Case 7
+            Case 5, 6, 7
                 DelayTime = 0
         End Select
 
@@ -177,7 +171,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Btn_AddNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_AddNode.Click, Btn_SetState.Click, Btn_SetGuard.Click, Btn_SetHeartbeat.Click
+    Private Sub Btn_AddNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_AddNode.Click
         ret = I8123_AddNode_List(SLOT, NODE, DelayTime, 200)
         If ret Then
             errstr = "AddNode Error, = " & Str(ret)
@@ -218,6 +212,32 @@ Public Class Form1
             Text_Consumer.Enabled = False
             Btn_SetHeartbeat.Enabled = False
             Btn_Clear.Enabled = False
+        End If
+    End Sub
+
+    Private Sub Btn_SetState_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_SetState.Click
+        ret = I8123_SetNodeState(SLOT, NODE, STA)
+        If ret Then
+            errstr = "SetNodeState Error, = " & Str(ret)
+            MessageBox.Show(errstr)
+        Else
+            MessageBox.Show(STA_Str)
+        End If
+    End Sub
+
+    Private Sub Btn_SetGuard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_SetGuard.Click
+        ret = I8123_SetGuarding(SLOT, NODE, Val(Text_GuardTime.Text), Val(Text_LifeTime.Text))
+        If ret Then
+            errstr = "SetGuarding Error, = " & Str(ret)
+            MessageBox.Show(errstr)
+        End If
+    End Sub
+
+    Private Sub Btn_SetHeartbeat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_SetHeartbeat.Click
+        ret = I8123_SetHeartbeat(SLOT, NODE, Val(Text_Heartbeat.Text), Val(Text_Consumer.Text))
+        If ret Then
+            errstr = "SetHeartbeat Error, = " & Str(ret)
+            MessageBox.Show(errstr)
         End If
     End Sub
 

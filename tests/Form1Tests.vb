@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Net.Sockets
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -111,6 +112,54 @@ Public Class Form1Tests
         Form.List_EMCY.Items.Add("EMCY: 01 00 00 00 00 00 00 00 ")
         Form.Btn_Clear.PerformClick()
         Assert.Equal(0, Form.List_EMCY.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SetStateSendsTheNmtCommandAndRefusesANodeNotListed()
+        StartMasterWithNode()
+        Dim console As TextWriter = System.Console.Out
+        Dim bus As New StringWriter()
+        System.Console.SetOut(bus)
+        Try
+            Form.Combo_State.SelectedIndex = 1
+            Assert.True(ClickClosingBox(Form.Btn_SetState))
+            Assert.Contains("Slot 0 COB-ID 000 Data 02 01", bus.ToString())
+
+            Form.Combo_Node.SelectedIndex = 1
+            Assert.True(ClickClosingBox(Form.Btn_SetState))
+            Assert.DoesNotContain("Data 02 02", bus.ToString())
+        Finally
+            System.Console.SetOut(console)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GuardingErrorOnlyWhenTheNodeStaysSilent()
+        StartMasterWithNode()
+        Form.Text_GuardTime.Text = "100"
+        Form.Text_LifeTime.Text = "3"
+        Form.Btn_SetGuard.PerformClick()
+
+        For i As Integer = 1 To 40
+            SendFrame(&H7, &H1, &H5)
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        Assert.Equal(0, Form.List_EMCY.Items.Count)
+
+        Assert.True(WaitFor(Function() Form.List_EMCY.Items.Count > 0))
+        Assert.Equal("Node  1 Guarding Error", Form.List_EMCY.Items(0))
+    End Sub
+
+    <Fact>
+    Public Sub HeartbeatErrorOnceWhenTheNodeStaysSilent()
+        StartMasterWithNode()
+        Form.Text_Consumer.Text = "100"
+        Form.Btn_SetHeartbeat.PerformClick()
+
+        Assert.True(WaitFor(Function() Form.List_EMCY.Items.Count > 0))
+        Assert.Equal("Node  1 Heartbeat Error", Form.List_EMCY.Items(0))
+        Assert.False(WaitFor(Function() Form.List_EMCY.Items.Count > 1))
     End Sub
 
     <Fact>
