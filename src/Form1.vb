@@ -177,6 +177,7 @@ Public Class Form1
             errstr = "AddNode Error, = " & Str(ret)
             MessageBox.Show(errstr)
         Else
+            Combo_Node.Enabled = False
             Btn_AddNode.Enabled = False
             Btn_AddNode.Visible = False
             Btn_Remove.Enabled = True
@@ -193,13 +194,14 @@ Public Class Form1
     End Sub
 
     Private Sub Btn_Remove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Remove.Click
-        ' Acts on the node Combo_Node selects now, which stays editable after a node is added.
+        ' Acts on the node Combo_Node selects, which is locked from Add Node until the node is removed.
         ret = I8123_RemoveNode(SLOT, NODE)
         If ret Then
             errstr = "RemoveNode Error, = " & Str(ret)
             MessageBox.Show(errstr)
         Else
 
+            Combo_Node.Enabled = True
             Btn_Remove.Enabled = False
             Btn_AddNode.Enabled = True
             Btn_AddNode.Visible = True
@@ -247,7 +249,9 @@ Public Class Form1
 
     Private Sub Text_GuardTime_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text_GuardTime.TextChanged
         ' Val keeps only the leading number, so "12a" becomes " 12" and "abc" becomes " 0". The
-        ' new text parses back to itself, so this handler does not keep re-running.
+        ' new text parses back to itself, so this handler does not keep re-running. The caret goes
+        ' back to the end, so typed digits stay in order.
         Text_GuardTime.Text = Str(Val(Text_GuardTime.Text))
+        Text_GuardTime.SelectionStart = Text_GuardTime.TextLength
     End Sub
 End Class

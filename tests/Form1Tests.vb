@@ -78,9 +78,11 @@ Public Class Form1Tests
         StartMasterWithNode()
         Assert.False(Form.Btn_AddNode.Visible)
         Assert.True(Form.Btn_SetState.Enabled)
+        Assert.False(Form.Combo_Node.Enabled)
 
         Form.Btn_Remove.PerformClick()
         Assert.True(Form.Btn_AddNode.Visible)
+        Assert.True(Form.Combo_Node.Enabled)
         Assert.False(Form.Btn_Remove.Enabled)
         Assert.False(Form.Btn_SetState.Enabled)
     End Sub
@@ -166,5 +168,11 @@ Public Class Form1Tests
     Public Sub GuardTimeKeepsOnlyTheLeadingNumber()
         Form.Text_GuardTime.Text = "12a"
         Assert.Equal(" 12", Form.Text_GuardTime.Text)
+
+        ' Typed digits go in at the caret.
+        Form.Text_GuardTime.Text = ""
+        Form.Text_GuardTime.SelectedText = "3"
+        Form.Text_GuardTime.SelectedText = "4"
+        Assert.Equal(" 34", Form.Text_GuardTime.Text)
     End Sub
 End Class
