@@ -81,9 +81,6 @@ Public Class Form1
             Case 5, 6, 7
                 DelayTime = 0
         End Select
-
-        Dim usint As Byte
-
     End Sub
 
     Private Sub Combo_Node_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo_Node.SelectedIndexChanged
@@ -109,8 +106,6 @@ Public Class Form1
                 STA = &H82
                 STA_Str = "Reset Communication"
         End Select
-
-        Dim usint As Integer
     End Sub
 
     Private Sub Btn_Initial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Initial.Click
