@@ -109,7 +109,7 @@ Public Class Form1
     End Sub
 
     Private Sub Btn_Initial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Initial.Click
-        ret = I8123_InitMaster(SLOT, Convert.ToByte(0), BAUD)
+        ret = I8123_InitMaster(SLOT, 0, BAUD)
 
         ' Any nonzero return counts as failure, and its code is shown.
         If (ret) Then
