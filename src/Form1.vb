@@ -116,11 +116,8 @@ Public Class Form1
             errstr = "Initial Error, = " & Str(ret)
             MessageBox.Show(errstr)
         Else
-            Dim UserNMTErr As UserNMTErrISR = New UserNMTErrISR(AddressOf NMTErrISR)
-            Dim UserEMCYErr As UserEMCYISR = New UserEMCYISR(AddressOf EMCYISR)
-
-            I8123_InstallNMTErrISR(SLOT, UserNMTErr)
-            I8123_InstallEMCYISR(SLOT, UserEMCYErr)
+            I8123_InstallNMTErrISR(SLOT, New UserNMTErrISR(AddressOf NMTErrISR))
+            I8123_InstallEMCYISR(SLOT, New UserEMCYISR(AddressOf EMCYISR))
             ' Slot and baud are locked while the master runs, because Shutdown and form close act
             ' on the SLOT held here.
             Combo_Slot.Enabled = False
